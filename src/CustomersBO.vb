@@ -1284,27 +1284,27 @@ Partial Public Class CustomersBO
         _FieldLengths.Add("cust_phonenighttype", 4)
         _FieldLengths.Add("cust_created", 8)
 
-        ' The numbers follow the DbType split above: 12 for each String column, 22 for each
-        ' AnsiString column, 8 for the Int32 columns and 4 for cust_created.
-        _FieldNativeDbTypes.Add("cust_pk", 8)
-        _FieldNativeDbTypes.Add("cust_company", 12)
-        _FieldNativeDbTypes.Add("cust_prefix", 12)
-        _FieldNativeDbTypes.Add("cust_fname", 12)
-        _FieldNativeDbTypes.Add("cust_mname", 12)
-        _FieldNativeDbTypes.Add("cust_lname", 12)
-        _FieldNativeDbTypes.Add("cust_suffix", 12)
-        _FieldNativeDbTypes.Add("cust_address1", 12)
-        _FieldNativeDbTypes.Add("cust_address2", 12)
-        _FieldNativeDbTypes.Add("cust_city", 12)
-        _FieldNativeDbTypes.Add("cust_state", 12)
-        _FieldNativeDbTypes.Add("cust_postal", 22)
-        _FieldNativeDbTypes.Add("cust_country", 12)
-        _FieldNativeDbTypes.Add("cust_email", 22)
-        _FieldNativeDbTypes.Add("cust_phoneday", 22)
-        _FieldNativeDbTypes.Add("cust_phonedaytype", 8)
-        _FieldNativeDbTypes.Add("cust_phonenight", 22)
-        _FieldNativeDbTypes.Add("cust_phonenighttype", 8)
-        _FieldNativeDbTypes.Add("cust_created", 4)
+        ' The native types follow the DbType split above: NVarChar for each String column, VarChar
+        ' for each AnsiString column, Int for the Int32 columns and DateTime for cust_created.
+        _FieldNativeDbTypes.Add("cust_pk", SqlDbType.Int)
+        _FieldNativeDbTypes.Add("cust_company", SqlDbType.NVarChar)
+        _FieldNativeDbTypes.Add("cust_prefix", SqlDbType.NVarChar)
+        _FieldNativeDbTypes.Add("cust_fname", SqlDbType.NVarChar)
+        _FieldNativeDbTypes.Add("cust_mname", SqlDbType.NVarChar)
+        _FieldNativeDbTypes.Add("cust_lname", SqlDbType.NVarChar)
+        _FieldNativeDbTypes.Add("cust_suffix", SqlDbType.NVarChar)
+        _FieldNativeDbTypes.Add("cust_address1", SqlDbType.NVarChar)
+        _FieldNativeDbTypes.Add("cust_address2", SqlDbType.NVarChar)
+        _FieldNativeDbTypes.Add("cust_city", SqlDbType.NVarChar)
+        _FieldNativeDbTypes.Add("cust_state", SqlDbType.NVarChar)
+        _FieldNativeDbTypes.Add("cust_postal", SqlDbType.VarChar)
+        _FieldNativeDbTypes.Add("cust_country", SqlDbType.NVarChar)
+        _FieldNativeDbTypes.Add("cust_email", SqlDbType.VarChar)
+        _FieldNativeDbTypes.Add("cust_phoneday", SqlDbType.VarChar)
+        _FieldNativeDbTypes.Add("cust_phonedaytype", SqlDbType.Int)
+        _FieldNativeDbTypes.Add("cust_phonenight", SqlDbType.VarChar)
+        _FieldNativeDbTypes.Add("cust_phonenighttype", SqlDbType.Int)
+        _FieldNativeDbTypes.Add("cust_created", SqlDbType.DateTime)
 
         ' Every column gets an entry, so a Dictionary indexer lookup by any column name finds a
         ' key. Looking up a name missing from this table would throw KeyNotFoundException.
