@@ -116,9 +116,7 @@ Partial Public Class CustomersBO
     End Function
 
     Protected Sub AddBrokenRule(ByVal Field As CustomersBOFieldNames, ByVal ErrorMessage As String)
-        ' The cast to System.Enum selects the base overload that takes any enum. Callers of this
-        ' class can then pass a CustomersBOFieldNames value without casting.
-        MyBase.AddBrokenRule(CType(Field, System.Enum), ErrorMessage)
+        MyBase.AddBrokenRule(Field, ErrorMessage)
     End Sub
 
     Protected Sub AddBrokenRule(ByVal FieldName As String, ByVal ErrorMessage As String)
@@ -126,9 +124,7 @@ Partial Public Class CustomersBO
     End Sub
 
     Protected Sub AddBrokenRuleByKey(ByVal Field As CustomersBOFieldNames, ByVal ErrorMessageKey As String)
-        ' Same cast as AddBrokenRule, for the overload that takes a message key instead of message
-        ' text.
-        MyBase.AddBrokenRuleByKey(CType(Field, System.Enum), ErrorMessageKey)
+        MyBase.AddBrokenRuleByKey(Field, ErrorMessageKey)
     End Sub
 
     Protected Sub AddBrokenRuleByKey(ByVal FieldName As String, ByVal ErrorMessageKey As String)
