@@ -538,8 +538,8 @@ Partial Public Class CustomersBO
     Public Event CheckFieldSecurity(ByVal sender As Object, ByVal e As CheckFieldSecurityEventArgs(Of CustomersBO.CustomersBOFieldNames))
 
     Protected Overrides Sub OnCheckFieldSecurity(ByVal e As CheckFieldSecurityEventArgsBase)
-        ' The DirectCast succeeds because CreateNewFieldSecurityEventArgs below this class's base
-        ' call builds CheckFieldSecurityEventArgs(Of CustomersBOFieldNames). Any other argument
+        ' The DirectCast succeeds because this class's CreateNewFieldSecurityEventArgs above
+        ' builds CheckFieldSecurityEventArgs(Of CustomersBOFieldNames). Any other argument
         ' type reaching this method throws InvalidCastException.
         RaiseEvent CheckFieldSecurity(Me, DirectCast(e, CheckFieldSecurityEventArgs(Of CustomersBOFieldNames)))
     End Sub
